@@ -1,0 +1,206 @@
+Imports System.Drawing.Graphics
+Imports System.Data.OleDb
+
+Public Class CircleGraph
+
+    Private Const COLNAME_PERCENT As String = "colPercent"
+
+    Private searched As Boolean = False
+    Private totalMoney As Long
+    Private lstCategoryMoney As New ArrayList
+
+    Private ReadOnly ColorOrder As Color() = {Color.Cyan, Color.SpringGreen, Color.Salmon, Color.Orange, Color.BlueViolet, Color.Sienna, Color.SlateGray, Color.Blue, Color.OliveDrab, Color.PaleVioletRed, Color.Gold, Color.Chocolate, Color.DarkGray, Color.DodgerBlue, Color.DarkViolet}
+
+    'formが閉じられたときの処理
+    Private Sub CircleGraph_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' Closing this form ends the whole application, not only this window.
+        Application.Exit()
+    End Sub
+    'formが読み込まれる際の処理
+    Private Sub CircleGraph_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+
+
+        'まずは年コンボボックスをセット
+        Dim SelectYearSql As String = "select distinct 年 from TBL_MEISAI order by 年"
+        Dim da As New DbAccess
+        da.Connect()
+        Dim dt As DataTable = da.ExecuteSql(SelectYearSql)
+        cmbYear.DataSource = dt
+        cmbYear.DisplayMember = "年"
+        da.Disconnect()
+
+    End Sub
+
+    '表示ボタンがクリックされたときの処理
+    Private Sub btnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDisp.Click
+        ' Drawing in repaint is skipped until this flag is set, so resizing before the first
+        ' search only lays out the controls.
+        searched = True
+        lstCategoryMoney.Clear()
+        totalMoney = 0
+
+        'dbにつなぎ、情報を取出してくる
+        'str1,str2が開始月、終了月
+        Dim dt As DataTable
+        Dim str1, str2 As String
+        If rbYearSpan.Checked Then
+            ' A year span runs from month 01 to month 12 of the selected year, built as the year
+            ' text plus two month digits.
+            str1 = cmbYear.Text & "01"
+            str2 = cmbYear.Text & "12"
+        Else
+            ' A month span uses the same value for start and end, so only that one month is
+            ' totalled.
+            str1 = makeNowStr(cmbYear.Text, cmbMonth.Text)
+            str2 = makeNowStr(cmbYear.Text, cmbMonth.Text)
+        End If
+        dt = getOutcomeCategTotal(str1, str2)
+
+        'datagridにセット
+        'ついでに円の割合も作っておく
+        Dim oMoneyInfo As MoneyInfo
+        Dim money As Long
+        For Each dr As DataRow In dt.Rows
+            money = dr("金額")
+            ' Negative amounts are turned positive so that each slice and the total are built from
+            ' magnitudes.
+            If money < 0 Then
+                money = -1 * money
+            End If
+            oMoneyInfo = New MoneyInfo(dr("カテゴリー"), money)
+            lstCategoryMoney.Add(oMoneyInfo)
+            totalMoney = totalMoney + money
+        Next
+
+        ' Columns are cleared before rebinding so that repeated searches do not add a second
+        ' percent column.
+        dataGrid.Columns.Clear()
+        dataGrid.DataSource = dt
+        For Each col As DataGridViewColumn In dataGrid.Columns
+            col.SortMode = DataGridViewColumnSortMode.NotSortable
+        Next
+        ' The percent column is added after the bound columns and is filled in by drawGraph.
+        dataGrid.Columns.Add(COLNAME_PERCENT, "割合")
+
+
+        repaint()
+
+    End Sub
+
+    '年コンボボックスが変更されたときの処理
+    Private Sub cmbYear_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbYear.SelectedValueChanged
+        If rbMonthSpan.Checked Then
+            setMonth()
+        End If
+    End Sub
+    '月間ボタンの状態が変更されたときの処理
+    Private Sub rbMonthSpan_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbMonthSpan.CheckedChanged
+        If rbMonthSpan.Checked Then
+            cmbMonth.Visible = True
+            lblMonth.Visible = True
+            setMonth()
+        Else
+            cmbMonth.Visible = False
+            lblMonth.Visible = False
+        End If
+    End Sub
+
+    'フォームの最高サイズが変更された時の処理
+    Private Sub Form1_MaximumSizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.MaximumSizeChanged
+        repaint()
+    End Sub
+
+    'フォームのサイズが変更された時の処理
+    Private Sub Form1_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
+        repaint()
+    End Sub
+
+    '月コンボボックスに値をセット
+    Private Sub setMonth()
+        Dim dt As DataTable = getMonthByYear(cmbYear.Text)
+        cmbMonth.DataSource = dt
+        cmbMonth.DisplayMember = "月"
+    End Sub
+    'グラフ下地
+    Private Sub drawBase(ByVal g As Graphics)
+    End Sub
+    'グラフ描写
+    Private Sub drawGraph(ByVal g As Graphics)
+        Dim sb As New SolidBrush(Color.Black)
+        Dim size As Integer = graphView.Height - 20
+        Dim linePos As Single = 0
+        Dim divPos As Single = 0
+        Dim colorPos As Integer = 0
+        Dim gridPos As Integer = 0
+
+        ' The pie uses the shorter side minus a 20-pixel margin, so it stays circular.
+        If size > (graphView.Width - 20) Then
+            size = graphView.Width - 20
+        End If
+
+        'ひとつずつ描写
+        For Each oMoneyInfo As MoneyInfo In lstCategoryMoney
+            sb.Color = ColorOrder(colorPos)
+
+            ' This is the sweep angle: 3000 out of a total of 12000 gives 90 degrees.
+            divPos = CSng(360 * oMoneyInfo.getMoney / totalMoney)
+            g.FillPie(sb, 10.0F, 20.0F, CSng(size), CSng(size), linePos, divPos)
+            ' Grid row and list entry share one index, because both come from the same rows of the
+            ' same table in the same order.
+            dataGrid.Rows(gridPos).DefaultCellStyle.BackColor = ColorOrder(colorPos)
+            dataGrid.Rows(gridPos).Cells(COLNAME_PERCENT).Value = FormatPercent(oMoneyInfo.getMoney / totalMoney, 2)
+            gridPos = gridPos + 1
+
+            linePos = linePos + divPos
+            colorPos += 1
+            ' After 15 categories the colors repeat, so the 16th slice is Cyan again.
+            If colorPos >= ColorOrder.Length Then
+                colorPos = 0
+            End If
+        Next
+        sb.Dispose()
+    End Sub
+    Private Sub repaint()
+        ' The pie box becomes a square of the smaller of width-330 and height-130, with the grid
+        ' 20 pixels to its right.
+        graphView.Width = Me.Width - 330
+        graphView.Height = Me.Height - 130
+        If graphView.Width < graphView.Height Then
+            graphView.Height = graphView.Width
+        Else
+            graphView.Width = graphView.Height
+        End If
+        dataGrid.Location = New Point(graphView.Location.X + graphView.Width + 20, graphView.Location.Y)
+        dataGrid.Height = graphView.Height
+        dataGrid.Width = Me.Width - dataGrid.Location.X - 20
+        If dataGrid.Columns.GetColumnsWidth(DataGridViewElementStates.Displayed) < dataGrid.Width Then
+            ' The grid shrinks to its columns' width so that no empty area is left beside them.
+            dataGrid.Width = dataGrid.Columns.GetColumnsWidth(DataGridViewElementStates.Displayed)
+        End If
+
+        If Not searched Then
+            Exit Sub
+        End If
+
+        ' The pie is drawn straight onto the control rather than into its Image, so every resize
+        ' draws it again.
+        graphView.CreateGraphics.Clear(graphView.BackColor)
+        drawBase(graphView.CreateGraphics)
+        drawGraph(graphView.CreateGraphics)
+    End Sub
+
+    '戻るボタン
+    Private Sub btnBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
+        ' Hiding instead of closing avoids FormClosed, which would exit the application.
+        My.Forms.Main.Show()
+        Me.Hide()
+    End Sub
+
+    'データグリッドで選択が変更されたとき
+    Private Sub dataGrid_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dataGrid.SelectionChanged
+        ' Selection is cleared at once so the selection highlight does not cover the row colors
+        ' that match the slices.
+        dataGrid.ClearSelection()
+    End Sub
+
+End Class
