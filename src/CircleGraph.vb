@@ -173,9 +173,11 @@ Public Class CircleGraph
         dataGrid.Location = New Point(graphView.Location.X + graphView.Width + 20, graphView.Location.Y)
         dataGrid.Height = graphView.Height
         dataGrid.Width = Me.Width - dataGrid.Location.X - 20
-        If dataGrid.Columns.GetColumnsWidth(DataGridViewElementStates.Displayed) < dataGrid.Width Then
+        ' Summed here, as Mono's GetColumnsWidth returns 0.
+        Dim columnsWidth As Integer = dataGrid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Sum(Function(c) c.Width)
+        If columnsWidth < dataGrid.Width Then
             ' The grid shrinks to its columns' width so that no empty area is left beside them.
-            dataGrid.Width = dataGrid.Columns.GetColumnsWidth(DataGridViewElementStates.Displayed)
+            dataGrid.Width = columnsWidth
         End If
 
         If Not searched Then
@@ -184,6 +186,8 @@ Public Class CircleGraph
 
         ' The pie is drawn straight onto the control rather than into its Image, so every resize
         ' draws it again.
+        ' A pending paint of graphView would cover the pie, so it is done first.
+        graphView.Update()
         graphView.CreateGraphics.Clear(graphView.BackColor)
         drawBase(graphView.CreateGraphics)
         drawGraph(graphView.CreateGraphics)

@@ -38,9 +38,9 @@ Public Class DbAccess
 
     ''' <summary>
     ''' On failure the stack trace goes to the console and the table is returned as filled so far,
-    ''' possibly empty, with no exception.
+    ''' possibly empty, with no exception. values, when given, go to the ? markers of sql in order.
     ''' </summary>
-    Public Function ExecuteSql(ByVal sql As String, Optional ByVal tot As Integer = -1) As DataTable
+    Public Function ExecuteSql(ByVal sql As String, Optional ByVal tot As Integer = -1, Optional ByVal values As Object() = Nothing) As DataTable
         Dim dt As New DataTable
         Try
             ' Passing _trn makes the command join an open transaction; outside one it is Nothing.
@@ -48,6 +48,9 @@ Public Class DbAccess
             If tot > -1 Then
                 cm.CommandTimeout = tot
             End If
+            For Each value As Object In If(values, {})
+                cm.Parameters.AddWithValue("?", value)
+            Next
             Dim da As New OleDbDataAdapter(cm)
             da.Fill(dt)
             da.Dispose()
