@@ -77,17 +77,18 @@ Namespace Global.System.Data.OleDb
     End Class
 
     Public Class OleDbDataAdapter
-        Private ReadOnly command As OleDbCommand
+        Friend Inner As SqliteDataAdapter
 
         Public Sub New(ByVal command As OleDbCommand)
-            Me.command = command
+            Inner = New SqliteDataAdapter(command.Inner)
         End Sub
 
         Public Function Fill(ByVal dataTable As DataTable) As Integer
-            Return New SqliteDataAdapter(command.Inner).Fill(dataTable)
+            Return Inner.Fill(dataTable)
         End Function
 
         Public Sub Dispose()
+            Inner.Dispose()
         End Sub
     End Class
 
