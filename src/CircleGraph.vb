@@ -33,8 +33,8 @@ Public Class CircleGraph
 
     '表示ボタンがクリックされたときの処理
     Private Sub btnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDisp.Click
-        ' Drawing in repaint is skipped until this flag is set, so resizing before the first
-        ' search only lays out the controls.
+        ' The pie is drawn only once this flag is set, so resizing before the first search only
+        ' lays out the controls.
         searched = True
         lstCategoryMoney.Clear()
         totalMoney = 0
@@ -184,13 +184,18 @@ Public Class CircleGraph
             Exit Sub
         End If
 
-        ' The pie is drawn straight onto the control rather than into its Image, so every resize
-        ' draws it again.
-        ' A pending paint of graphView would cover the pie, so it is done first.
-        graphView.Update()
-        graphView.CreateGraphics.Clear(graphView.BackColor)
-        drawBase(graphView.CreateGraphics)
-        drawGraph(graphView.CreateGraphics)
+        ' The pie is drawn by graphView's Paint handler, so it is drawn again whenever the box is
+        ' painted, after a resize or after being covered. Refresh paints it at once, so drawGraph
+        ' fills in the table's shares and colors before the table is painted.
+        graphView.Refresh()
+    End Sub
+
+    'グラフ領域が描画されるときの処理
+    Private Sub graphView_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles graphView.Paint
+        If searched Then
+            drawBase(e.Graphics)
+            drawGraph(e.Graphics)
+        End If
     End Sub
 
     '戻るボタン

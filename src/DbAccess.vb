@@ -31,14 +31,15 @@ Public Class DbAccess
         Try
             _con.Close()
             _con.ConnectionString = Nothing
+            _con = Nothing
         Catch ex As Exception
             Throw New Exception("Disconnect Error", ex)
         End Try
     End Sub
 
     ''' <summary>
-    ''' On failure the stack trace goes to the console and the table is returned as filled so far,
-    ''' possibly empty, with no exception. values, when given, go to the ? markers of sql in order.
+    ''' On failure it throws, like the other members. values, when given, go to the ? markers of sql
+    ''' in order.
     ''' </summary>
     Public Function ExecuteSql(ByVal sql As String, Optional ByVal tot As Integer = -1, Optional ByVal values As Object() = Nothing) As DataTable
         Dim dt As New DataTable
@@ -56,7 +57,7 @@ Public Class DbAccess
             da.Dispose()
             cm.Dispose()
         Catch ex As Exception
-            Console.Write(ex.StackTrace)
+            Throw New Exception("ExecuteSql Error", ex)
         End Try
         Return dt
     End Function
@@ -86,13 +87,17 @@ Public Class DbAccess
     End Function
 
     Public Function ExecuteNonQuery(ByVal sql As String, Optional ByVal tot As Integer = -1) As Integer
+        Dim ret As Integer
         Try
             Dim cm As New OleDbCommand(sql, _con, _trn)
-            Dim ret As Integer = cm.ExecuteNonQuery()
+            If tot > -1 Then
+                cm.CommandTimeout = tot
+            End If
+            ret = cm.ExecuteNonQuery()
         Catch ex As Exception
             Throw New Exception("ExecuteNonQuery Error", ex)
         End Try
-        Return 0
+        Return ret
     End Function
 
     Public Sub BeginTransaction()

@@ -19,6 +19,13 @@ Public Class CircleGraphTests
         Next
     End Sub
 
+    Private Shared Function ScreenColor(ByVal at As Point) As Integer
+        Using shot As New Bitmap(1, 1)
+            Graphics.FromImage(shot).CopyFromScreen(at, Point.Empty, shot.Size)
+            Return shot.GetPixel(0, 0).ToArgb()
+        End Using
+    End Function
+
     Private Shared Function Column(ByVal graph As CircleGraph, ByVal name As String) As String()
         Return graph.dataGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(name).FormattedValue)).ToArray()
     End Function
@@ -40,10 +47,15 @@ Public Class CircleGraphTests
             ' The first slice (交通, Cyan) sweeps clockwise from three o'clock; look inside it on screen.
             Dim radius As Integer = (graph.graphView.Height - 20) \ 2
             Dim inside As Point = graph.graphView.PointToScreen(New Point(10 + radius + radius * 3 \ 4, 20 + radius + radius \ 4))
-            Using shot As New Bitmap(1, 1)
-                Graphics.FromImage(shot).CopyFromScreen(inside, Point.Empty, shot.Size)
-                Assert.Equal(Color.Cyan.ToArgb(), shot.GetPixel(0, 0).ToArgb())
+            Assert.Equal(Color.Cyan.ToArgb(), ScreenColor(inside))
+
+            ' Still there after another window has covered it.
+            Using cover As New Form With {.StartPosition = FormStartPosition.Manual, .Bounds = graph.Bounds}
+                cover.Show()
+                Settle()
             End Using
+            Settle()
+            Assert.Equal(Color.Cyan.ToArgb(), ScreenColor(inside))
         End Using
     End Sub
 

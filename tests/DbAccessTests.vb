@@ -4,7 +4,7 @@ Imports Xunit
 Public Class DbAccessTests
 
     <Fact>
-    Public Sub ExecuteSqlFillsTableAndOnBadSqlReturnsEmptyTable()
+    Public Sub ExecuteSqlFillsTableAndOnBadSqlThrows()
         TestDb.Create("insert into TBL_MEISAI values (2025, 1, '食費', -300), (2025, 2, '給料', 1000), (2024, 1, '食費', -50)")
         Dim da As New DbAccess
         da.Connect()
@@ -12,18 +12,13 @@ Public Class DbAccessTests
         Assert.Equal({"食費", "給料"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r("カテゴリー").ToString()))
         Assert.Equal(-300L, CLng(dt.Rows(0)("金額")))
 
-        Dim output As TextWriter = Console.Out
-        Dim written As New StringWriter
-        Console.SetOut(written)
-        dt = da.ExecuteSql("select * from NO_SUCH_TABLE")
-        Console.SetOut(output)
-        Assert.Equal(0, dt.Rows.Count)
-        Assert.Contains("ExecuteSql", written.ToString())
+        Dim ex As Exception = Assert.Throws(Of Exception)(Sub() da.ExecuteSql("select * from NO_SUCH_TABLE"))
+        Assert.Equal("ExecuteSql Error", ex.Message)
         da.Disconnect()
     End Sub
 
     <Fact>
-    Public Sub RollbackDropsAndCommitKeepsTheRow()
+    Public Sub RollbackDropsAndCommitKeepsTheRowAfterReconnecting()
         TestDb.Create()
         Dim da As New DbAccess
         da.Connect()
@@ -36,7 +31,6 @@ Public Class DbAccessTests
         da.ExecuteNonQuery("insert into TBL_MEISAI values (2025, 1, '食費', -300)")
         da.CommitTransaction()
         da.Disconnect()
-        da = New DbAccess
         da.Connect()
         Assert.Equal(1, da.ExecuteSql("select * from TBL_MEISAI").Rows.Count)
         da.Disconnect()
