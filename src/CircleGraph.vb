@@ -106,12 +106,12 @@ Public Class CircleGraph
     End Sub
 
     'フォームの最高サイズが変更された時の処理
-    Private Sub Form1_MaximumSizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.MaximumSizeChanged
+    Private Sub CircleGraph_MaximumSizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.MaximumSizeChanged
         repaint()
     End Sub
 
     'フォームのサイズが変更された時の処理
-    Private Sub Form1_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub CircleGraph_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         repaint()
     End Sub
 
