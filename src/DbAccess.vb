@@ -8,7 +8,7 @@ Public Class DbAccess
     Dim _con As OleDb.OleDbConnection = Nothing
     Dim _trn As OleDb.OleDbTransaction = Nothing
 
-    Public Sub Connect(Optional ByVal tot As Integer = -1)
+    Public Sub Connect(Optional ByVal timeout As Integer = -1)
         Try
             If _con Is Nothing Then
                 _con = New OleDbConnection()
@@ -17,8 +17,7 @@ Public Class DbAccess
                 Dim p As String = Application.ExecutablePath.Substring(0, InStrRev(Application.ExecutablePath, "\"))
                 _con.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & p & "kakeiboData.mdb"
             End If
-            Dim dbtest As String = Application.ExecutablePath()
-            If tot > -1 Then
+            If timeout > -1 Then
             End If
             _con.Open()
         Catch ex As Exception
@@ -41,13 +40,13 @@ Public Class DbAccess
     ''' On failure it throws, like the other members. values, when given, go to the ? markers of sql
     ''' in order.
     ''' </summary>
-    Public Function ExecuteSql(ByVal sql As String, Optional ByVal tot As Integer = -1, Optional ByVal values As Object() = Nothing) As DataTable
+    Public Function ExecuteSql(ByVal sql As String, Optional ByVal timeout As Integer = -1, Optional ByVal values As Object() = Nothing) As DataTable
         Dim dt As New DataTable
         Try
             ' Passing _trn makes the command join an open transaction; outside one it is Nothing.
             Dim cm As New OleDbCommand(sql, _con, _trn)
-            If tot > -1 Then
-                cm.CommandTimeout = tot
+            If timeout > -1 Then
+                cm.CommandTimeout = timeout
             End If
             For Each value As Object In If(values, {})
                 cm.Parameters.AddWithValue("?", value)
@@ -86,12 +85,12 @@ Public Class DbAccess
         Return 0
     End Function
 
-    Public Function ExecuteNonQuery(ByVal sql As String, Optional ByVal tot As Integer = -1) As Integer
+    Public Function ExecuteNonQuery(ByVal sql As String, Optional ByVal timeout As Integer = -1) As Integer
         Dim ret As Integer
         Try
             Dim cm As New OleDbCommand(sql, _con, _trn)
-            If tot > -1 Then
-                cm.CommandTimeout = tot
+            If timeout > -1 Then
+                cm.CommandTimeout = timeout
             End If
             ret = cm.ExecuteNonQuery()
         Catch ex As Exception
