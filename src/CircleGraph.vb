@@ -40,21 +40,21 @@ Public Class CircleGraph
         totalMoney = 0
 
         'dbにつなぎ、情報を取出してくる
-        'str1,str2が開始月、終了月
+        'fromMonth,toMonthが開始月、終了月
         Dim dt As DataTable
-        Dim str1, str2 As String
+        Dim fromMonth, toMonth As String
         If rbYearSpan.Checked Then
             ' A year span runs from month 01 to month 12 of the selected year, built as the year
             ' text plus two month digits.
-            str1 = cmbYear.Text & "01"
-            str2 = cmbYear.Text & "12"
+            fromMonth = cmbYear.Text & "01"
+            toMonth = cmbYear.Text & "12"
         Else
             ' A month span uses the same value for start and end, so only that one month is
             ' totalled.
-            str1 = makeNowStr(cmbYear.Text, cmbMonth.Text)
-            str2 = makeNowStr(cmbYear.Text, cmbMonth.Text)
+            fromMonth = makeNowStr(cmbYear.Text, cmbMonth.Text)
+            toMonth = makeNowStr(cmbYear.Text, cmbMonth.Text)
         End If
-        dt = getOutcomeCategTotal(str1, str2)
+        dt = getOutcomeCategTotal(fromMonth, toMonth)
 
         'datagridにセット
         'ついでに円の割合も作っておく
