@@ -128,8 +128,8 @@ Public Class CircleGraph
     Private Sub drawGraph(ByVal g As Graphics)
         Dim sb As New SolidBrush(Color.Black)
         Dim size As Integer = graphView.Height - 20
-        Dim linePos As Single = 0
-        Dim divPos As Single = 0
+        Dim startAngle As Single = 0
+        Dim sweepAngle As Single = 0
         Dim colorPos As Integer = 0
         Dim gridPos As Integer = 0
 
@@ -143,15 +143,15 @@ Public Class CircleGraph
             sb.Color = ColorOrder(colorPos)
 
             ' This is the sweep angle: 3000 out of a total of 12000 gives 90 degrees.
-            divPos = CSng(360 * oMoneyInfo.getMoney / totalMoney)
-            g.FillPie(sb, 10.0F, 20.0F, CSng(size), CSng(size), linePos, divPos)
+            sweepAngle = CSng(360 * oMoneyInfo.getMoney / totalMoney)
+            g.FillPie(sb, 10.0F, 20.0F, size, size, startAngle, sweepAngle)
             ' Grid row and list entry share one index, because both come from the same rows of the
             ' same table in the same order.
             dataGrid.Rows(gridPos).DefaultCellStyle.BackColor = ColorOrder(colorPos)
             dataGrid.Rows(gridPos).Cells(COLNAME_PERCENT).Value = FormatPercent(oMoneyInfo.getMoney / totalMoney, 2)
             gridPos = gridPos + 1
 
-            linePos = linePos + divPos
+            startAngle = startAngle + sweepAngle
             colorPos += 1
             ' After 15 categories the colors repeat, so the 16th slice is Cyan again.
             If colorPos >= ColorOrder.Length Then
