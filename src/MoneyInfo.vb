@@ -19,14 +19,10 @@ Public Class MoneyInfo
         Me.category = category
     End Sub
 
-    ''' <summary>
-    ''' Money is returned as a String; arithmetic on it in callers relies on Option Strict Off
-    ''' conversion.
-    ''' </summary>
-    Public Function getMoney() As String
+    Public Function getMoney() As Long
         Return money
     End Function
-    Public Sub setMoney(ByVal money As String)
+    Public Sub setMoney(ByVal money As Long)
         Me.money = money
     End Sub
 
